@@ -202,6 +202,9 @@ Public Class FrmDeck
                 cmd.Parameters.AddWithValue("?", tbSonst.Text)
                 cmd.Parameters.AddWithValue("?", tbKdnr.Text)
                 cmd.ExecuteNonQuery()
+                cmd.Parameters.Clear()
+                cmd.CommandText = "select @@identity"
+                merkIndex = cmd.ExecuteScalar
             Else
                 cmd.CommandText = "update kennw set anwendung = ?, benutznam = ?, kennw = ?, sonst = ?, kdnr = ?, häufig = '" & häufig & "', aktdatum = '" & Format(Now, "dd.MM.yyyy") & "' where auto = " & merkIndex
                 cmd.Parameters.AddWithValue("?", tbAnw.Text)
@@ -228,10 +231,10 @@ Public Class FrmDeck
             DGV1.Item(6, DGV1.CurrentRow.Index).Value = häufig
             DGV1.Item(7, DGV1.CurrentRow.Index).Value = Format(Now, "dd.MM.yyyy")
         Else
-            DGV1.Rows.Add("0", tbAnw.Text, tbBenutz.Text, tbKennw.Text, tbSonst.Text, tbKdnr.Text, häufig, Format(Now, "dd.MM.yyyy"))
+            DGV1.Rows.Add(merkIndex, tbAnw.Text, tbBenutz.Text, tbKennw.Text, tbSonst.Text, tbKdnr.Text, häufig, Format(Now, "dd.MM.yyyy"))
             merkAnw = tbAnw.Text
         End If
-        If DGV1.RowCount > 2 Then
+        If DGV1.RowCount > 1 Then
             Call DGV1.Sort(DGV1.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
         End If
         'neuen Datensatz komfortabel veschieben:'

@@ -1,0 +1,81 @@
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports Mono.Data.Sqlite
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' What the tests share: a thread for the forms, a database of their own, the answers to message and
+' input boxes, and clicks on the program's controls.
+Module Helpers
+    Friend Const DatabaseFile = "C:\zendedor - Zahlen\daten\zhl.mdb"
+
+    ' The texts of the boxes answered, in order.
+    Friend ReadOnly Answered As New List(Of String)
+
+    ' Runs a test on a thread of its own, so that the forms' default instances begin anew.
+    Sub OnFormThread(test As Action)
+        Dim failure As ExceptionDispatchInfo = Nothing
+        Answered.Clear()
+        Dim thread As New Threading.Thread(Sub()
+                                               Try
+                                                   test()
+                                               Catch ex As Exception
+                                                   failure = ExceptionDispatchInfo.Capture(ex)
+                                               Finally
+                                                   For Each form In Application.OpenForms.Cast(Of Form).ToList()
+                                                       form.Dispose()
+                                                   Next
+                                               End Try
+                                           End Sub)
+        thread.SetApartmentState(Threading.ApartmentState.STA)
+        thread.Start()
+        thread.Join()
+        failure?.Throw()
+    End Sub
+
+    ' Makes a new folder the current one and the database file in it from the shipped schema,
+    ' followed by the statements given.
+    Function NewDatabase(Optional statements As String = "", Optional file As String = DatabaseFile) As String
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "ixtarex-tests", Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim schema = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "zhl.sql"))
+        Environment.CurrentDirectory = folder
+        Query(schema & statements, file)
+        Return folder
+    End Function
+
+    ' Runs sql on the database file; each row of its result as its values joined by "|".
+    Function Query(sql As String, Optional file As String = DatabaseFile) As List(Of String)
+        Dim rows As New List(Of String)
+        Using connection As New SqliteConnection("Data Source=" & file)
+            connection.Open()
+            Using command As New SqliteCommand(sql, connection), reader = command.ExecuteReader()
+                While reader.Read()
+                    rows.Add(String.Join("|", Enumerable.Range(0, reader.FieldCount).Select(Function(i) reader(i).ToString())))
+                End While
+            End Using
+        End Using
+        Return rows
+    End Function
+
+    ' Answers the next modal box from a timer tick: keeps its text, puts input into its text box
+    ' where given, and clicks the button named.
+    Sub AnswerNext(button As String, Optional input As String = Nothing)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
+                                   If box Is Nothing Then Exit Sub
+                                   timer.Dispose()
+                                   Dim message = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                   Answered.Add(If(message IsNot Nothing, CStr(message.GetValue(box)), box.Controls.OfType(Of Label).First().Text))
+                                   If input IsNot Nothing Then box.Controls.OfType(Of TextBox).First().Text = input
+                                   box.Controls.OfType(Of Button).First(Function(b) b.Text = button).PerformClick()
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ' A click on a control, raised as the control raises it.
+    Sub ClickOn(control As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+End Module
