@@ -241,3 +241,35 @@ Public Class FrmDeckTests
                      End Sub)
     End Sub
 End Class
+
+Public Class FrmDeckClosingTests
+    Private Shared ReadOnly Link As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\zendedor-Zahlen.lnk"
+
+    <Fact>
+    Sub Closing_ReplacesZahlenStartWithTheNewOneAndMakesTheDesktopLink()
+        OnFormThread(Sub()
+                         NewDatabase()
+                         IO.File.WriteAllText("C:\zendedor - Zahlen\ZahlenStart.exe", "alt")
+                         IO.File.WriteAllText("C:\zendedor - Zahlen\Temp\ZahlenStart.exe", "neu")
+                         IO.File.WriteAllText(Link, "alter Link")
+                         Global.ixtarex.My.MyProject.Forms.FrmDeck.Show()
+                         Global.ixtarex.My.MyProject.Forms.FrmDeck.Close()
+                         Assert.Equal("neu", IO.File.ReadAllText("C:\zendedor - Zahlen\ZahlenStart.exe"))
+                         Assert.False(IO.File.Exists("C:\zendedor - Zahlen\Temp\ZahlenStart.exe"))
+                         Assert.Contains("Path=C:\zendedor - Zahlen\zendedor - Zahlen.exe", IO.File.ReadAllLines(Link))
+                         IO.File.Delete(Link)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Sub Closing_WithoutANewZahlenStartChangesNothing()
+        OnFormThread(Sub()
+                         NewDatabase()
+                         IO.File.WriteAllText("C:\zendedor - Zahlen\ZahlenStart.exe", "alt")
+                         Global.ixtarex.My.MyProject.Forms.FrmDeck.Show()
+                         Global.ixtarex.My.MyProject.Forms.FrmDeck.Close()
+                         Assert.Equal("alt", IO.File.ReadAllText("C:\zendedor - Zahlen\ZahlenStart.exe"))
+                         Assert.False(IO.File.Exists(Link))
+                     End Sub)
+    End Sub
+End Class

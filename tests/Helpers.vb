@@ -58,18 +58,22 @@ Module Helpers
         Return rows
     End Function
 
-    ' Answers the next modal box from a timer tick: keeps its text, puts input into its text box
-    ' where given, and clicks the button named.
+    ' Answers the next modal box from a timer tick: keeps its text (else its type's name), puts input
+    ' into its text box where given, and clicks the button named, or closes the box.
     Sub AnswerNext(button As String, Optional input As String = Nothing)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
                                    If box Is Nothing Then Exit Sub
                                    timer.Dispose()
-                                   Dim message = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                   Answered.Add(If(message IsNot Nothing, CStr(message.GetValue(box)), box.Controls.OfType(Of Label).First().Text))
+                                   Dim said = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(box)
+                                   Answered.Add(If(said, If(box.Controls.OfType(Of Label).FirstOrDefault()?.Text, box.GetType().Name)))
                                    If input IsNot Nothing Then box.Controls.OfType(Of TextBox).First().Text = input
-                                   box.Controls.OfType(Of Button).First(Function(b) b.Text = button).PerformClick()
+                                   If button Is Nothing Then
+                                       box.Close()
+                                   Else
+                                       box.Controls.OfType(Of Button).First(Function(b) b.Text = button).PerformClick()
+                                   End If
                                End Sub
         timer.Start()
     End Sub

@@ -1,0 +1,97 @@
+Imports System.Drawing.Printing
+
+Public Class FrmDruckauswahlTests
+    Private Const Entries = "insert into kennw (anwendung, benutznam, kennw, sonst, kdnr, häufig, aktdatum) values
+        ('bank', 'max', 'geheim', 'pin 1', '4711', 'j', '01.12.2026'), ('Alt', 'ute', 'alt', '', '', 'n', '01.01.2020'),
+        ('Amazon', 'moritz', 'pw', '', '', 'j', '02.12.2026'); update nutzer set nutzer = 'Erika';"
+
+    ' FrmDruckauswahl as the main window's printer button opens it.
+    Private Shared Function Open() As FrmDruckauswahl
+        NewDatabase(Entries)
+        Global.ixtarex.My.MyProject.Forms.FrmDeck.Show()
+        Global.ixtarex.My.MyProject.Forms.FrmDeck.ToolStripButtonDruck.PerformClick()
+        Return Global.ixtarex.My.MyProject.Forms.FrmDruckauswahl
+    End Function
+
+    Private Shared Function Rows(choice As FrmDruckauswahl) As String()
+        Return choice.DGVDruck.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))).ToArray()
+    End Function
+
+    ' Whether the page has black ink, such as text, between the lines top and bottom.
+    Private Shared Function Inked(page As Bitmap, top As Integer, bottom As Integer) As Boolean
+        Return Enumerable.Range(top, bottom - top + 1).Any(Function(y) Enumerable.Range(0, page.Width).Any(Function(x) page.GetPixel(x, y).R < 100))
+    End Function
+
+    <Fact>
+    Sub Choices_FillTheGridFromTheMainListAndChooseTheTitle()
+        OnFormThread(Sub()
+                         Dim choice = Open()
+                         choice.RBHäufig.Checked = True
+                         Assert.Equal({"Amazon|moritz|pw|||02.12.2026", "bank|max|geheim|pin 1|4711|01.12.2026"}, Rows(choice))
+                         Assert.Equal("j", häufig)
+                         choice.RBWeitere.Checked = True
+                         Assert.Equal({"Alt|ute|alt|||Archiv"}, Rows(choice))
+                         Assert.Equal("n", häufig)
+                         choice.RBAlle.Checked = True
+                         Assert.Equal({"Amazon|moritz|pw|||02.12.2026", "bank|max|geheim|pin 1|4711|01.12.2026", "|||||", "Alt|ute|alt|||Archiv"}, Rows(choice))
+                         Assert.Equal("a", häufig)
+                     End Sub)
+    End Sub
+
+    ' Mono gives no printable area, so each page holds one row of the grid; the rows start at 91.
+    <Fact>
+    Sub Printing_PutsTheChosenRowsOnThePagesAndWithoutAChoiceOnlyTheHeaders()
+        OnFormThread(Sub()
+                         Dim choice = Open()
+                         Dim controller As New PreviewPrintController
+                         choice.PrintDocument1.PrintController = controller
+                         choice.PrintDocument1.Print()
+                         Dim page = CType(controller.GetPreviewPageInfo().Single().Image, Bitmap)
+                         Assert.True(Inked(page, 62, 88))
+                         Assert.False(Inked(page, 93, 140))
+                         choice.RBWeitere.Checked = True
+                         choice.PrintDocument1.Print()
+                         For Each info In controller.GetPreviewPageInfo()
+                             Assert.True(Inked(CType(info.Image, Bitmap), 93, 114))
+                         Next
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Sub Ansehen_ShowsThePreviewAndClosesTheForm()
+        OnFormThread(Sub()
+                         Dim choice = Open()
+                         choice.RBHäufig.Checked = True
+                         AnswerNext(Nothing)
+                         choice.CMDAnsehen.PerformClick()
+                         Assert.Equal("PrintPreviewDialog", Answered.Single())
+                         Assert.True(choice.IsDisposed)
+                     End Sub)
+    End Sub
+
+    ' The stand-in printer writes the PDF into ~/PDF. Mono's PostScript output loses text drawn in
+    ' the table's cells, so the title and the user are what can be read back from it.
+    <Fact>
+    Sub Drucken_PrintsThroughThePrintDialogAndClosesTheForm()
+        OnFormThread(Sub()
+                         Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+                         IO.Directory.CreateDirectory(folder)
+                         Dim before = IO.Directory.GetFiles(folder)
+                         Dim choice = Open()
+                         choice.RBHäufig.Checked = True
+                         AnswerNext("OK")
+                         choice.CMDDrucken.PerformClick()
+                         Assert.True(choice.IsDisposed)
+                         Dim text = ""
+                         For wait = 1 To 300
+                             For Each pdf In IO.Directory.GetFiles(folder).Except(before)
+                                 text = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+                             Next
+                             If text.Contains("Kennwortliste - aktuelle") Then Exit For
+                             Threading.Thread.Sleep(100)
+                         Next
+                         Assert.Contains("Kennwortliste - aktuelle", text)
+                         Assert.Contains("Erika", text)
+                     End Sub)
+    End Sub
+End Class
