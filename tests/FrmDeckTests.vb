@@ -1,7 +1,4 @@
 Public Class FrmDeckTests
-    Private Const Entries = "insert into kennw (anwendung, benutznam, kennw, sonst, kdnr, häufig, aktdatum) values
-        ('bank', 'max', 'geheim', 'pin 1', '4711', 'j', '01.12.2026'), ('Alt', 'ute', 'alt', '', '', 'n', '01.01.2020'),
-        ('Amazon', 'moritz', 'pw', '', '', 'j', '02.12.2026');"
     Private Shared ReadOnly Today As String = Date.Now.ToString("dd.MM.yyyy")
 
     Private Shared Function Open() As FrmDeck

@@ -1,13 +1,9 @@
 Imports System.Drawing.Printing
 
 Public Class FrmDruckauswahlTests
-    Private Const Entries = "insert into kennw (anwendung, benutznam, kennw, sonst, kdnr, häufig, aktdatum) values
-        ('bank', 'max', 'geheim', 'pin 1', '4711', 'j', '01.12.2026'), ('Alt', 'ute', 'alt', '', '', 'n', '01.01.2020'),
-        ('Amazon', 'moritz', 'pw', '', '', 'j', '02.12.2026'); update nutzer set nutzer = 'Erika';"
-
     ' FrmDruckauswahl as the main window's printer button opens it.
     Private Shared Function Open() As FrmDruckauswahl
-        NewDatabase(Entries)
+        NewDatabase(Entries & "update nutzer set nutzer = 'Erika';")
         Global.ixtarex.My.MyProject.Forms.FrmDeck.Show()
         Global.ixtarex.My.MyProject.Forms.FrmDeck.ToolStripButtonDruck.PerformClick()
         Return Global.ixtarex.My.MyProject.Forms.FrmDruckauswahl

@@ -8,6 +8,10 @@ Imports Mono.Data.Sqlite
 ' input boxes, and clicks on the program's controls.
 Module Helpers
     Friend Const DatabaseFile = "C:\zendedor - Zahlen\daten\zhl.mdb"
+    ' Two entries of the current list and one of the archive.
+    Friend Const Entries = "insert into kennw (anwendung, benutznam, kennw, sonst, kdnr, häufig, aktdatum) values
+        ('bank', 'max', 'geheim', 'pin 1', '4711', 'j', '01.12.2026'), ('Alt', 'ute', 'alt', '', '', 'n', '01.01.2020'),
+        ('Amazon', 'moritz', 'pw', '', '', 'j', '02.12.2026');"
 
     ' The texts of the boxes answered, in order.
     Friend ReadOnly Answered As New List(Of String)
