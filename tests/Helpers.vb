@@ -39,19 +39,19 @@ Module Helpers
 
     ' Makes a new folder the current one and the database file in it from the shipped schema,
     ' followed by the statements given.
-    Function NewDatabase(Optional statements As String = "", Optional file As String = DatabaseFile) As String
+    Function NewDatabase(Optional statements As String = "") As String
         Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "ixtarex-tests", Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(folder)
         Dim schema = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "zhl.sql"))
         Environment.CurrentDirectory = folder
-        Query(schema & statements, file)
+        Query(schema & statements)
         Return folder
     End Function
 
-    ' Runs sql on the database file; each row of its result as its values joined by "|".
-    Function Query(sql As String, Optional file As String = DatabaseFile) As List(Of String)
+    ' Runs sql on the database file in the current folder; each row of its result as its values joined by "|".
+    Function Query(sql As String) As List(Of String)
         Dim rows As New List(Of String)
-        Using connection As New SqliteConnection("Data Source=" & file)
+        Using connection As New SqliteConnection("Data Source=" & DatabaseFile)
             connection.Open()
             Using command As New SqliteCommand(sql, connection), reader = command.ExecuteReader()
                 While reader.Read()
