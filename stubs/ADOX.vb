@@ -1,5 +1,5 @@
 ' Stand-in for the ADOX COM library (not on Mono): the catalog of the SQLite file that stands for
-' the Jet database, reached through an ADODB.Connection of ADODB.vb.
+' the Jet database, reached through an ADODB.Connection of ADODB.vb and the commands of OleDb.vb.
 Namespace Global.ADOX
     Public Enum DataTypeEnum
         adVarWChar
@@ -11,10 +11,9 @@ Namespace Global.ADOX
         ' A name that is not among the database's tables is an error, as with Jet.
         Public ReadOnly Property Tables(name As String) As Table
             Get
-                Using command As New SqliteCommand("select count(*) from sqlite_master where type = 'table' and name = ?", ActiveConnection.Inner.Inner)
-                    command.Parameters.Add(New SqliteParameter With {.Value = name})
-                    If CLng(command.ExecuteScalar()) = 0 Then Throw New ArgumentException("Die Tabelle '" & name & "' ist nicht in der Auflistung.")
-                End Using
+                Dim command As New OleDb.OleDbCommand With {.Connection = ActiveConnection.Inner, .CommandText = "select count(*) from sqlite_master where type = 'table' and name = ?"}
+                command.Parameters.AddWithValue("?", name)
+                If CLng(command.ExecuteScalar()) = 0 Then Throw New ArgumentException("Die Tabelle '" & name & "' ist nicht in der Auflistung.")
                 Return New Table With {.Name = name, .Catalog = Me}
             End Get
         End Property
@@ -39,9 +38,8 @@ Namespace Global.ADOX
         Public Sub Append(column As Column, type As DataTypeEnum)
             Dim sql = "alter table [" & Table.Name.Replace("]", "]]") & "] add column [" & column.Name.Replace("]", "]]") & "] varchar(" & column.DefinedSize & ") collate nocase"
             If Equals(column.Properties("Nullable").Value, False) Then sql &= " not null"
-            Using command As New SqliteCommand(sql, Table.Catalog.ActiveConnection.Inner.Inner)
-                command.ExecuteNonQuery()
-            End Using
+            Dim command As New OleDb.OleDbCommand With {.Connection = Table.Catalog.ActiveConnection.Inner, .CommandText = sql}
+            command.ExecuteNonQuery()
         End Sub
     End Class
 
