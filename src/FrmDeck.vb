@@ -84,7 +84,7 @@ Public Class FrmDeck
             Exit Sub
         End Try
         'eigentliche Anzeige vorbereiten
-        If DGV1.RowCount > 0 Then
+        If DGV1.Rows.GetRowCount(DataGridViewElementStates.Visible) > 0 Then
             If lastKw IsNot Nothing Then
                 If lastKw.Length > 0 Then
                     For i = 0 To DGV1.RowCount - 1
@@ -128,13 +128,14 @@ Public Class FrmDeck
                     Exit For
                 End If
             Next
+            If DGV1.Rows.GetRowCount(DataGridViewElementStates.Visible) = 0 Then Call CmdNeu_Click(sender, e)
         Else
             Call CmdNeu_Click(sender, e)
         End If
     End Sub
 
     Private Sub DGV1_Click(sender As Object, e As EventArgs) Handles DGV1.Click
-        If DGV1.RowCount = 0 Then
+        If DGV1.Rows.GetRowCount(DataGridViewElementStates.Visible) = 0 Then
             cmdLösch.Enabled = False
             cmdLösch.Enabled = False
             CMDverschieb.Enabled = False
@@ -156,6 +157,7 @@ Public Class FrmDeck
             ToolTip1.SetToolTip(CMDverschieb, "in aktuelle verschieben")
         End If
         CMDverschieb.Enabled = True
+        cmdLösch.Enabled = True
 
         If Start = False Then
             con.ConnectionString = "Provider = Microsoft.Jet.OLEDB.4.0;Data Source=" & Anwendungspfad & "daten\zhl.mdb; Jet OLEDB:Database Password=<DB_PASSWORD>;"
@@ -237,15 +239,13 @@ Public Class FrmDeck
         If DGV1.RowCount > 1 Then
             Call DGV1.Sort(DGV1.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
         End If
-        'neuen Datensatz komfortabel veschieben:'
-        If Neu = True Then
-            For i = 0 To DGV1.RowCount - 1
-                If DGV1.Item(1, i).Value.ToString = merkAnw Then
-                    rowmerker = i
-                    Exit For
-                End If
-            Next
-        End If
+        'gespeicherten Datensatz komfortabel veschieben:'
+        For i = 0 To DGV1.RowCount - 1
+            If CType(DGV1.Item(0, i).Value, Integer) = merkIndex Then
+                rowmerker = i
+                Exit For
+            End If
+        Next
         Neu = False
 
         If Mehrneu = True Then
@@ -296,8 +296,10 @@ Public Class FrmDeck
             MessageBox.Show(c.Message & Environment.NewLine & "Löschen fehlgeschlagen!")
             Exit Sub
         End Try
+        'Mono behielte sonst die gelöschte letzte Zeile als aktuelle Zelle'
+        If DGV1.Rows.GetRowCount(DataGridViewElementStates.Visible) = 1 Then DGV1.CurrentCell = Nothing
         DGV1.Rows.RemoveAt(rowmerker)
-        If DGV1.RowCount >= 1 Then
+        If DGV1.Rows.GetRowCount(DataGridViewElementStates.Visible) >= 1 Then
             For i = 0 To DGV1.Rows.Count - 1
                 If DGV1.Rows(i).Visible = True Then
                     DGV1.CurrentCell = DGV1.Rows(i).Cells(1)
@@ -446,9 +448,11 @@ Public Class FrmDeck
             cmd.ExecuteNonQuery()
             con.Close()
             DGV1.Rows(rowmerker).Visible = False
-            If DGV1.Rows.Count > 0 Then
-                DGV1.CurrentCell = DGV1.Rows(0).Cells(1)
+            If DGV1.Rows.GetRowCount(DataGridViewElementStates.Visible) > 0 Then
+                DGV1.CurrentCell = DGV1.Rows(DGV1.Rows.GetFirstRow(DataGridViewElementStates.Visible)).Cells(1)
                 Call DGV1_Click(sender, e)
+            Else
+                Call CmdNeu_Click(sender, e)
             End If
         Catch c
             MessageBox.Show(c.Message & Environment.NewLine & "Löschen fehlgeschlagen!")

@@ -51,13 +51,33 @@ Public Class FrmDeckTests
     End Sub
 
     <Fact>
-    Sub Start_WithNoEntriesGoesIntoNewEntryMode()
+    Sub Start_WithNoEntriesGoesIntoNewEntryMode_AndAClickIntoTheEmptyListLeavesDeleteWorking()
         OnFormThread(Sub()
                          NewDatabase()
                          Dim deck = Open()
                          Assert.Empty(deck.DGV1.Rows)
                          Assert.False(deck.cmdNeu.Enabled)
                          Assert.True(Neu)
+                         ClickOn(deck.DGV1)
+                         Fill(deck, "Post", "", "", "", "")
+                         deck.cmdOK.PerformClick()
+                         AnswerNext("Yes")
+                         deck.cmdLösch.PerformClick()
+                         Assert.Empty(Query("select * from kennw"))
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Sub Start_WithEveryEntryArchivedGoesIntoNewEntryMode()
+        OnFormThread(Sub()
+                         NewDatabase("insert into kennw (anwendung, häufig) values ('Alt', 'n');")
+                         Dim deck = Open()
+                         Assert.True(Neu)
+                         Fill(deck, "Post", "", "", "", "")
+                         deck.cmdOK.PerformClick()
+                         Assert.Equal({"Alt|n", "Post|j"}, Query("select anwendung, häufig from kennw order by anwendung"))
+                         Assert.Equal({"Post"}, Visible(deck))
+                         Assert.Equal("Post", deck.DGV1.CurrentRow.Cells(1).Value)
                      End Sub)
     End Sub
 
@@ -115,6 +135,11 @@ Public Class FrmDeckTests
                          deck.cmdOK.PerformClick()
                          Assert.Equal({"bank|maxi|neu|pin 2|4712|j|" & Today}, Query("select anwendung, benutznam, kennw, sonst, kdnr, häufig, aktdatum from kennw where anwendung = 'bank'"))
                          Assert.Equal("maxi", deck.DGV1.CurrentRow.Cells(2).Value)
+                         deck.tbAnw.Text = "Ab"
+                         deck.cmdOK.PerformClick()
+                         Assert.Equal({"Ab", "Amazon"}, Visible(deck))
+                         Assert.Equal("Ab", deck.DGV1.CurrentRow.Cells(1).Value)
+                         Assert.Equal({"Ab"}, Query("select lastkw from nutzer"))
                      End Sub)
     End Sub
 
@@ -132,6 +157,12 @@ Public Class FrmDeckTests
                          deck.cmdLösch.PerformClick()
                          Assert.Equal({"Amazon"}, Visible(deck))
                          Assert.Equal({"Alt", "Amazon"}, Query("select anwendung from kennw order by anwendung"))
+                         AnswerNext("Yes")
+                         deck.cmdLösch.PerformClick()
+                         Assert.Equal({"Alt"}, Query("select anwendung from kennw"))
+                         Assert.True(Neu)
+                         deck.CMDWeitere.PerformClick()
+                         Assert.Equal("Alt", deck.tbAnw.Text)
                      End Sub)
     End Sub
 
@@ -175,6 +206,21 @@ Public Class FrmDeckTests
     End Sub
 
     <Fact>
+    Sub SwitchLists_ToAnEmptyArchiveGoesIntoNewEntryMode()
+        OnFormThread(Sub()
+                         NewDatabase("insert into kennw (anwendung, häufig) values ('Amazon', 'j');")
+                         Dim deck = Open()
+                         deck.CMDWeitere.PerformClick()
+                         ClickOn(deck.DGV1)
+                         Assert.Equal({"", "", "", "", ""}, Fields(deck))
+                         Fill(deck, "Post", "", "", "", "")
+                         deck.cmdOK.PerformClick()
+                         Assert.Equal({"Amazon|j", "Post|n"}, Query("select anwendung, häufig from kennw order by anwendung"))
+                         Assert.Equal({"Post"}, Visible(deck))
+                     End Sub)
+    End Sub
+
+    <Fact>
     Sub Move_TakesAnEntryToTheArchiveAndBack()
         OnFormThread(Sub()
                          NewDatabase(Entries)
@@ -189,6 +235,11 @@ Public Class FrmDeckTests
                          deck.CMDverschieb.PerformClick()
                          Assert.Equal({"Alt"}, Visible(deck))
                          Assert.Equal({"j"}, Query("select häufig from kennw where anwendung = 'bank'"))
+                         AnswerNext("OK")
+                         deck.CMDverschieb.PerformClick()
+                         Assert.Empty(Answered)
+                         Assert.Equal({"j"}, Query("select häufig from kennw where anwendung = 'Alt'"))
+                         Assert.Equal({"", "", "", "", ""}, Fields(deck))
                      End Sub)
     End Sub
 
@@ -262,6 +313,7 @@ Public Class FrmDeckClosingTests
     Sub Closing_WithoutANewZahlenStartChangesNothing()
         OnFormThread(Sub()
                          NewDatabase()
+                         IO.File.Delete(Link)
                          IO.File.WriteAllText("C:\zendedor - Zahlen\ZahlenStart.exe", "alt")
                          Global.ixtarex.My.MyProject.Forms.FrmDeck.Show()
                          Global.ixtarex.My.MyProject.Forms.FrmDeck.Close()
