@@ -94,7 +94,8 @@ Public Class FrmDeck
                             Exit For
                         End If
                     Next
-                Else
+                End If
+                If tbAnw.Text = "" Then 'lastKw nicht sichtbar: ersten sichtbaren Eintrag wählen
                     For i = 0 To DGV1.RowCount - 1
                         If DGV1.Rows(i).Visible = True Then
                             DGV1.CurrentCell = DGV1.Rows(i).Cells(1)

@@ -202,6 +202,10 @@ Public Class FrmDeckTests
                          deck.CMDWeitere.PerformClick()
                          Assert.Equal({"Amazon", "bank"}, Visible(deck))
                          Assert.Equal("Archiv", deck.CMDWeitere.Text)
+                         Assert.Equal({"Amazon", "moritz", "pw", "", ""}, Fields(deck))
+                         deck.tbBenutz.Text = "anna"
+                         deck.cmdOK.PerformClick()
+                         Assert.Equal({"Alt|ute|n", "Amazon|anna|j"}, Query("select anwendung, benutznam, häufig from kennw where anwendung like 'A%' order by anwendung"))
                      End Sub)
     End Sub
 
