@@ -206,8 +206,9 @@ Public Class FrmDruckauswahl
                     pages.Add(pageCounter + i, New PageDetails With {.columns = pages(i).columns, .rows = 0, .startCol = pages(i).startCol, .startRow = x})
 
                 Next
-                RowSum = 85
-                currentRow = 0
+                ' Row x opens the new page, so it counts there.
+                RowSum = 85 + ZeilHöhe
+                currentRow = 1
 
             End If
 
@@ -298,11 +299,8 @@ Public Class FrmDruckauswahl
                                             ' Data rows start at 91, one unit below the header row
                                             ' drawn from 60 to 90.
                                             y = 91
-                                            ' The upper bound is inclusive. On a single page it
-                                            ' reaches one index past the last grid row, and the
-                                            ' empty Catch swallows that exception. An empty grid
-                                            ' ends up printing headers only.
-                                            For rowCounter As Integer = pages(p).startRow To pages(p).startRow + pages(p).rows
+                                            ' An empty grid ends up printing headers only.
+                                            For rowCounter As Integer = pages(p).startRow To pages(p).startRow + pages(p).rows - 1
 
                                                 ' Set initial column X draw position
                                                 x = 0

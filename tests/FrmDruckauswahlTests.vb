@@ -1,12 +1,15 @@
 Imports System.Drawing.Printing
 
 Public Class FrmDruckauswahlTests
-    ' FrmDruckauswahl as the main window's printer button opens it.
-    Private Shared Function Open() As FrmDruckauswahl
-        NewDatabase(Entries & "update nutzer set nutzer = 'Erika';")
+    ' FrmDruckauswahl as the main window's printer button opens it, with the printable area of an A4
+    ' page, which Mono leaves empty.
+    Private Shared Function Open(Optional statements As String = "") As FrmDruckauswahl
+        NewDatabase(Entries & "update nutzer set nutzer = 'Erika';" & statements)
         Global.ixtarex.My.MyProject.Forms.FrmDeck.Show()
         Global.ixtarex.My.MyProject.Forms.FrmDeck.ToolStripButtonDruck.PerformClick()
-        Return Global.ixtarex.My.MyProject.Forms.FrmDruckauswahl
+        Dim choice = Global.ixtarex.My.MyProject.Forms.FrmDruckauswahl
+        GetType(PageSettings).GetField("printableArea", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(choice.PrintDocument1.DefaultPageSettings, New RectangleF(0, 0, 827, 1169))
+        Return choice
     End Function
 
     Private Shared Function Rows(choice As FrmDruckauswahl) As String()
@@ -34,7 +37,7 @@ Public Class FrmDruckauswahlTests
                      End Sub)
     End Sub
 
-    ' Mono gives no printable area, so each page holds one row of the grid; the rows start at 91.
+    ' The rows start at 91, 25 high.
     <Fact>
     Sub Printing_PutsTheChosenRowsOnThePagesAndWithoutAChoiceOnlyTheHeaders()
         OnFormThread(Sub()
@@ -50,6 +53,27 @@ Public Class FrmDruckauswahlTests
                          For Each info In controller.GetPreviewPageInfo()
                              Assert.True(Inked(CType(info.Image, Bitmap), 93, 114))
                          Next
+                     End Sub)
+    End Sub
+
+    ' An A4 page holds 28 rows; the footer's band below them stays free.
+    <Fact>
+    Sub Printing_BreaksALongListIntoPagesThatHoldEachRowOnce()
+        OnFormThread(Sub()
+                         Dim choice = Open("with recursive n(i) as (select 1 union all select i + 1 from n where i < 60)
+                             insert into kennw (anwendung, häufig) select 'Eintrag ' || i, 'j' from n;")
+                         choice.RBHäufig.Checked = True
+                         Dim controller As New PreviewPrintController
+                         choice.PrintDocument1.PrintController = controller
+                         choice.PrintDocument1.Print()
+                         Dim pages = controller.GetPreviewPageInfo().Select(Function(info) CType(info.Image, Bitmap)).ToArray()
+                         Assert.Equal(3, pages.Length)
+                         For Each page In pages.Take(2)
+                             Assert.True(Inked(page, 768, 788))
+                             Assert.False(Inked(page, 793, 813))
+                         Next
+                         Assert.True(Inked(pages(2), 218, 238))
+                         Assert.False(Inked(pages(2), 243, 263))
                      End Sub)
     End Sub
 
