@@ -38,7 +38,7 @@ Module Module1
     Public con As New OleDb.OleDbConnection
     Public cmd As New OleDb.OleDbCommand
     Public tabAnz As Integer
-    Public spaltanz As Integer 'im laufen der Routine 0 bis 100!
+    Public spaltanz As Integer 'im laufen der Routine 0 bis 255!
     Public SpaNam(100) As String
     Public Tabs(99) As String 'in neuer Tabelle gefundene tabellennamen
     Public aktDB As String 'Pfad/Name einer existierenden DB, dessen Struktur comprimiert werden soll
@@ -57,23 +57,26 @@ Module Module1
         sConnStr = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & aktDB
         oConn = New ADODB.Connection()
         oConn.Open(sConnStr)
-        oADOXCat = New ADOX.Catalog()
-        oADOXCat.ActiveConnection = oConn
-        oTable = oADOXCat.Tables(aktTab)
-        Dim t = oTable
-        column = New ADOX.Column
-        With column
-            ' ParentCatalog is set before Properties is read, because ADOX exposes the provider's
-            ' column properties such as Nullable only once the catalog is known.
-            .ParentCatalog = oADOXCat
-            .Name = aktCol
-            .Type = ADOX.DataTypeEnum.adVarWChar
-            ' 255 is the longest Text field Jet allows.
-            .DefinedSize = 255
-            .Properties("Nullable").Value = True
-        End With 'columnm
-        oTable.Columns.Append(column, ADOX.DataTypeEnum.adVarWChar)
-        oConn.Close()
+        Try
+            oADOXCat = New ADOX.Catalog()
+            oADOXCat.ActiveConnection = oConn
+            oTable = oADOXCat.Tables(aktTab)
+            Dim t = oTable
+            column = New ADOX.Column
+            With column
+                ' ParentCatalog is set before Properties is read, because ADOX exposes the provider's
+                ' column properties such as Nullable only once the catalog is known.
+                .ParentCatalog = oADOXCat
+                .Name = aktCol
+                .Type = ADOX.DataTypeEnum.adVarWChar
+                ' 255 is the longest Text field Jet allows.
+                .DefinedSize = 255
+                .Properties("Nullable").Value = True
+            End With 'columnm
+            oTable.Columns.Append(column, ADOX.DataTypeEnum.adVarWChar)
+        Finally
+            oConn.Close()
+        End Try
 
         oTable = Nothing
         oADOXCat = Nothing
@@ -122,7 +125,7 @@ Module Module1
     Public Sub Spaltennamen_auslesen()
         Dim asd As New ADODB.Connection
         Dim oRs As New ADODB.Recordset
-        SpaNam = New String(100) {}  'internes speicherfeld neu dimmen
+        SpaNam = New String(255) {}  'internes speicherfeld neu dimmen (Jet: bis 255 Felder)
         spaltanz = 0
         Dim ConnString2 As String
         Dim SQLString As String

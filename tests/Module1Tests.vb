@@ -43,13 +43,18 @@ Public Class Module1Tests
 
     <Fact>
     Sub Spaltennamen_auslesen_ReadsTheColumnNamesAndTheRowCount()
-        NewDatabase("insert into kennw (anwendung) values ('a'), ('b');")
+        NewDatabase("insert into kennw (anwendung) values ('a'), ('b');
+            create table breit (" & String.Join(", ", Enumerable.Range(0, 102).Select(Function(n) "f" & n)) & ");")
         aktDB = DatabaseFile
         aktTab = "kennw"
         Spaltennamen_auslesen()
         Assert.Equal(8, spaltanz)
         Assert.Equal({"auto", "anwendung", "benutznam", "kennw", "sonst", "kdnr", "häufig", "aktdatum", Nothing}, SpaNam.Take(9))
         Assert.Equal(2, rowanz)
+        aktTab = "breit"
+        Spaltennamen_auslesen()
+        Assert.Equal(102, spaltanz)
+        Assert.Equal("f101", SpaNam(101))
     End Sub
 
     <Fact>
