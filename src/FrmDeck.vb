@@ -288,13 +288,14 @@ Public Class FrmDeck
         Try
             con.Open()
             cmd.Parameters.Clear()
-            cmd.CommandText = "delete from kennw where anwendung = ?"
-            cmd.Parameters.AddWithValue("?", merkAnw)
+            cmd.CommandText = "delete from kennw where auto = ?"
+            cmd.Parameters.AddWithValue("?", merkIndex)
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
             con.Close()
         Catch c
             MessageBox.Show(c.Message & Environment.NewLine & "Löschen fehlgeschlagen!")
+            con.Close()
             Exit Sub
         End Try
         'Mono behielte sonst die gelöschte letzte Zeile als aktuelle Zelle'
@@ -304,8 +305,9 @@ Public Class FrmDeck
             For i = 0 To DGV1.Rows.Count - 1
                 If DGV1.Rows(i).Visible = True Then
                     DGV1.CurrentCell = DGV1.Rows(i).Cells(1)
+                    Call DGV1_Click(sender, e)
+                    Exit For
                 End If
-                Call DGV1_Click(sender, e)
             Next
         Else
             Call CmdNeu_Click(sender, e)
@@ -374,9 +376,9 @@ Public Class FrmDeck
             lastListe = "weitere"
             häufig = "j"
         Else
+            lastListe = "Grundliste"
             Call Kennwörter_einlesen()
             CMDWeitere.Text = "Archiv"
-            lastListe = "Grundliste"
             häufig = "n"
 
         End If
