@@ -61,7 +61,6 @@ Module Module1
             oADOXCat = New ADOX.Catalog()
             oADOXCat.ActiveConnection = oConn
             oTable = oADOXCat.Tables(aktTab)
-            Dim t = oTable
             column = New ADOX.Column
             With column
                 ' ParentCatalog is set before Properties is read, because ADOX exposes the provider's
@@ -96,8 +95,7 @@ Module Module1
             sConnStr = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & aktDB
             con = New OleDb.OleDbConnection(sConnStr)
             con.Open()
-            Dim tbl As System.Data.DataTable = New System.Data.DataTable()
-            tbl = con.GetSchema("Tables")
+            Dim tbl As System.Data.DataTable = con.GetSchema("Tables")
             For Each row As System.Data.DataRow In tbl.Rows
                 If (Not bSkipSystemTables) OrElse row("TABLE_TYPE").ToString() = "TABLE" Then
                     ' Tabs holds at most 100 names; a 101st ends in the Catch message.
@@ -123,25 +121,25 @@ Module Module1
         Next
     End Sub
     Public Sub Spaltennamen_auslesen()
-        Dim asd As New ADODB.Connection
+        Dim oConnection As New ADODB.Connection
         Dim oRs As New ADODB.Recordset
         SpaNam = New String(255) {}  'internes speicherfeld neu dimmen (Jet: bis 255 Felder)
         spaltanz = 0
-        Dim ConnString2 As String
+        Dim ConnString As String
         Dim SQLString As String
-        ConnString2 = "Data Source=" & aktDB
-        asd.Provider = "Microsoft.Jet.OLEDB.4.0;"
-        asd.ConnectionString = ConnString2
-        asd.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-        asd.Mode = ADODB.ConnectModeEnum.adModeShareDenyNone
+        ConnString = "Data Source=" & aktDB
+        oConnection.Provider = "Microsoft.Jet.OLEDB.4.0;"
+        oConnection.ConnectionString = ConnString
+        oConnection.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        oConnection.Mode = ADODB.ConnectModeEnum.adModeShareDenyNone
         ' Doubling any ] keeps a table name that contains one inside the bracketed identifier.
         SQLString = "SELECT * FROM [" & Replace(aktTab, "]", "]]") & "]"
-        asd.Open()
-        oRs.ActiveConnection = asd
+        oConnection.Open()
+        oRs.ActiveConnection = oConnection
         oRs.CursorType = ADODB.CursorTypeEnum.adOpenKeyset
         oRs.LockType = ADODB.LockTypeEnum.adLockOptimistic
         Try
-            oRs.Open(SQLString, asd, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
+            oRs.Open(SQLString, oConnection, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
         Catch ex As Exception
             ' End stops the whole application, not just this routine.
             MessageBox.Show(ex.Message)
@@ -154,7 +152,7 @@ Module Module1
         spaltanz = oRs.Fields.Count
         rowanz = oRs.RecordCount
         oRs.Close()
-        asd.Close()
+        oConnection.Close()
     End Sub
     Function CreateShortcut(sLinkFile As String, sTargetFile As String, Optional sArguments As String = "",
                         Optional sDescription As String = "", Optional sWorkingDir As String = "") As Boolean
