@@ -71,9 +71,9 @@ Public Class FrmDeck
                 AktDatum = reader("aktdatum").ToString
                 DGV1.Rows.Add(Index, Anw, Nutznam, KW, Sonst, Kdnr, häufig, AktDatum)
                 If häufig = "j" Then
-                    DGV1.Rows(DGV1.Rows(DGV1.Rows.Count - 1).Index).Visible = True
+                    DGV1.Rows(DGV1.Rows.Count - 1).Visible = True
                 Else
-                    DGV1.Rows(DGV1.Rows(DGV1.Rows.Count - 1).Index).Visible = False
+                    DGV1.Rows(DGV1.Rows.Count - 1).Visible = False
                 End If
             End While
             reader.Close()
@@ -137,7 +137,6 @@ Public Class FrmDeck
 
     Private Sub DGV1_Click(sender As Object, e As EventArgs) Handles DGV1.Click
         If DGV1.Rows.GetRowCount(DataGridViewElementStates.Visible) = 0 Then
-            cmdLösch.Enabled = False
             cmdLösch.Enabled = False
             CMDverschieb.Enabled = False
             Exit Sub
@@ -339,8 +338,7 @@ Public Class FrmDeck
 
     Private Sub CmdKop_Click(sender As Object, e As EventArgs) Handles cmdKop.Click
         Clipboard.Clear()
-        row = TBs.Text
-        Clipboard.SetText(row)
+        Clipboard.SetText(TBs.Text)
     End Sub
 
 
@@ -359,7 +357,7 @@ Public Class FrmDeck
         cmdKop.Enabled = True
     End Sub
 
-    Private Sub Tbpin_Click(sender As Object, e As EventArgs) Handles tbSonst.Click
+    Private Sub Tbsonst_Click(sender As Object, e As EventArgs) Handles tbSonst.Click
         TBs = tbSonst
         cmdKop.Enabled = True
     End Sub
