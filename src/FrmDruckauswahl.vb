@@ -19,7 +19,7 @@ Public Class FrmDruckauswahl
 
     End Structure
     Private pages As Dictionary(Of Integer, PageDetails)
-    Private maxPagesWide, maxWidth, maxHeight, RowSum, pageCounter, rowCounter, StartZeile, ZeilHöhe As Integer
+    Private maxPagesWide, maxWidth, maxHeight, RowSum, pageCounter, ZeilHöhe As Integer
 
     Private Sub CMDDrucken_Click(sender As Object, e As EventArgs) Handles CMDDrucken.Click
 
@@ -238,14 +238,14 @@ Public Class FrmDruckauswahl
             Using StrichFarbe As Pen = New Pen(Color.Gray, 0.2)
                 Using blackBrush As SolidBrush = New SolidBrush(Color.Black)
                     Using grayBrush As SolidBrush = New SolidBrush(Color.LightGray)
-                        Using courrierFont As Font = New Font("Arial", 9, FontStyle.Regular)
+                        Using TextFont As Font = New Font("Arial", 9, FontStyle.Regular)
                             Using NameFont As Font = New Font("Arial", 11, FontStyle.Bold)
                                 Using SeitenFont As Font = New Font("Arial", 8, FontStyle.Regular)
-                                    Using lightblueBrush As SolidBrush = New SolidBrush(Color.FromArgb(116, 229, 229, 229))
+                                    Using stripeBrush As SolidBrush = New SolidBrush(Color.FromArgb(116, 229, 229, 229))
 
                                         rect = New Rectangle(0, 20, 300, 20)
                                         stringFormat.Alignment = StringAlignment.Near
-                                        e.Graphics.DrawString(Nutzer, courrierFont, Brushes.Black, rect, stringFormat)
+                                        e.Graphics.DrawString(Nutzer, TextFont, Brushes.Black, rect, stringFormat)
 
                                         rect = New Rectangle(0, 20, 1000, 30)
                                         stringFormat.Alignment = StringAlignment.Center
@@ -341,11 +341,11 @@ Public Class FrmDruckauswahl
                                                             ' across page breaks.
                                                             If rowCounter Mod 2 = 0 Then
 
-                                                                e.Graphics.FillRectangle(lightblueBrush, r)
+                                                                e.Graphics.FillRectangle(stripeBrush, r)
 
                                                             End If
 
-                                                            e.Graphics.DrawString(DGVDruck.Item(c, rowCounter).Value.ToString(), courrierFont, Brushes.Black, r, stringFormat)
+                                                            e.Graphics.DrawString(DGVDruck.Item(c, rowCounter).Value.ToString(), TextFont, Brushes.Black, r, stringFormat)
 
                                                         Else
 
