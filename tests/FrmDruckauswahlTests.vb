@@ -16,6 +16,14 @@ Public Class FrmDruckauswahlTests
         Return choice.DGVDruck.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))).ToArray()
     End Function
 
+    ' The pages of a print of the chosen list, as the preview draws them.
+    Private Shared Function Preview(choice As FrmDruckauswahl) As Bitmap()
+        Dim controller As New PreviewPrintController
+        choice.PrintDocument1.PrintController = controller
+        choice.PrintDocument1.Print()
+        Return controller.GetPreviewPageInfo().Select(Function(info) CType(info.Image, Bitmap)).ToArray()
+    End Function
+
     ' Whether the page has black ink, such as text, between the lines top and bottom.
     Private Shared Function Inked(page As Bitmap, top As Integer, bottom As Integer) As Boolean
         Return Enumerable.Range(top, bottom - top + 1).Any(Function(y) Enumerable.Range(0, page.Width).Any(Function(x) page.GetPixel(x, y).R < 100))
@@ -42,16 +50,12 @@ Public Class FrmDruckauswahlTests
     Sub Printing_PutsTheChosenRowsOnThePagesAndWithoutAChoiceOnlyTheHeaders()
         OnFormThread(Sub()
                          Dim choice = Open()
-                         Dim controller As New PreviewPrintController
-                         choice.PrintDocument1.PrintController = controller
-                         choice.PrintDocument1.Print()
-                         Dim page = CType(controller.GetPreviewPageInfo().Single().Image, Bitmap)
+                         Dim page = Preview(choice).Single()
                          Assert.True(Inked(page, 62, 88))
                          Assert.False(Inked(page, 93, 140))
                          choice.RBWeitere.Checked = True
-                         choice.PrintDocument1.Print()
-                         For Each info In controller.GetPreviewPageInfo()
-                             Assert.True(Inked(CType(info.Image, Bitmap), 93, 114))
+                         For Each archived In Preview(choice)
+                             Assert.True(Inked(archived, 93, 114))
                          Next
                      End Sub)
     End Sub
@@ -63,10 +67,7 @@ Public Class FrmDruckauswahlTests
                          Dim choice = Open("with recursive n(i) as (select 1 union all select i + 1 from n where i < 60)
                              insert into kennw (anwendung, häufig) select 'Eintrag ' || i, 'j' from n;")
                          choice.RBHäufig.Checked = True
-                         Dim controller As New PreviewPrintController
-                         choice.PrintDocument1.PrintController = controller
-                         choice.PrintDocument1.Print()
-                         Dim pages = controller.GetPreviewPageInfo().Select(Function(info) CType(info.Image, Bitmap)).ToArray()
+                         Dim pages = Preview(choice)
                          Assert.Equal(3, pages.Length)
                          For Each page In pages.Take(2)
                              Assert.True(Inked(page, 768, 788))
